@@ -274,7 +274,7 @@ Module GUI__MAIN_OPERATIONS
             Dim CTRL__EMC_SLOPES_sel_index As Byte = CByte(.ComboBox__APP_NCV705x4_EMC_SLOPES.SelectedIndex)
             Dim CTRL__DIAGEN_sel_index As Boolean = .CheckBox__APP_NCV705x4_DIAGEN.Checked
             err_code_app_cmd = APP__ACTIONS_NCV70501.NCV70501_APP_CMD__WRITE_MODES(CTRL__STEP_MODE_sel_index, CTRL__EMC_SLOPES_sel_index, SleepOption, CTRL__DIAGEN_sel_index)
-            err_code = CByte(err_code + err_code_app_cmd)
+            err_code = err_code Or err_code_app_cmd
 
 
             ''------------------------------------------------------------
@@ -291,7 +291,7 @@ Module GUI__MAIN_OPERATIONS
             err_code_app_cmd = APP__ACTIONS_NCV70501.NCV70501_APP_CMD__WRITE_MOTOR_PARAMS(CTRL__DIR_POLARITY_sel_index, CTRL__RUN_HOLD_POLARITY_sel_index, _
                                                                                           CTRL__NXT_sel_index, _
                                                                                           CTRL__EN_sel_index, CTRL__STALL_THRESHOLD_sel_index)
-            err_code = CByte(err_code + err_code_app_cmd)
+            err_code = err_code Or err_code_app_cmd
 
 
             ''------------------------------------------------------------
@@ -484,7 +484,7 @@ Module GUI__MAIN_OPERATIONS
         Dim temp_DIR As Byte = &H0      ''INIT variable
         Dim temp_read_DIRpin As Boolean = True
 
-        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_BEMF_DIRpin(temp_BEMF, temp_DIR, temp_read_DIRpin, info_txt, DeviceID)
+        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_BEMF_DIRpin(temp_BEMF, temp_DIR, temp_read_DIRpin, info_txt, , DeviceID)
 
         ' On any nonzero code the text filled in by the read is dropped and empty text is
         ' returned.
