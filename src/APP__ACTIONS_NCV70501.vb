@@ -448,11 +448,11 @@ Module APP__ACTIONS_NCV70501
             'UPDATE FIELDS
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.NXTP_BitVal = False          'NXTP <=0
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = True            'DIRP <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H0) <> 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H80) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = False
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = True          'RHBP <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H0) <> 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H40) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = False
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = True         'MOTEN <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H0) <> 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H10) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = False
         End If
 
         Return TMP_ERR_CODE
@@ -606,12 +606,12 @@ Module APP__ACTIONS_NCV70501
         ' prefix.
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.TOP_BOTTOM_REG_X_BitVal = True       ''Top transistor
-            If (DeviceAns_16bit And &H0) <> 0 Then
+            If (DeviceAns_16bit And &H40) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.TOP_BOTTOM_REG_X_BitVal = False      'bottom transistor
                 DecodedStr = DecodedStr & "TOPX "
             End If
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.SIGN_X_BitVal = True       'positive phase depends on the electric position of the motor
-            If (DeviceAns_16bit And &H0) <> 0 Then
+            If (DeviceAns_16bit And &H20) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.SIGN_X_BitVal = False      'negative phase depends on the electric position of the motor
                 DecodedStr = DecodedStr & "SIGNX "
             End If
@@ -651,12 +651,12 @@ Module APP__ACTIONS_NCV70501
         ' prefix.
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.TOP_BOTTOM_REG_Y_BitVal = True       ''Top transistor
-            If (DeviceAns_16bit And &H0) <> 0 Then
+            If (DeviceAns_16bit And &H40) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.TOP_BOTTOM_REG_Y_BitVal = False      'bottom transistor
                 DecodedStr = DecodedStr & "TOPY "
             End If
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.SIGN_Y_BitVal = True       'positive phase depends on the electric position of the motor
-            If (DeviceAns_16bit And &H0) <> 0 Then
+            If (DeviceAns_16bit And &H20) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.SIGN_Y_BitVal = False      'negative phase depends on the electric position of the motor
                 DecodedStr = DecodedStr & "SIGNY "
             End If
@@ -833,6 +833,7 @@ Module APP__ACTIONS_NCV70501
                 ' NCV705x4_APP_CMD__READ_BEMF_DIRpin.
                 If (REGVal And CInt(&H20)) <> 0 Then DecodedStr = DecodedStr & "  BEMF_NegSign"
                 DAC_LSB = 0.5
+                TMP_VAR_I = REGVal And CInt(&H1F)
                 DAC_LSB = CSng(DAC_LSB * (4 * TMP_VAR_I * 2.41) / 160)
                 DecodedStr = DecodedStr & "BEMF [V] = " & Str(Math.Round(CDbl(DAC_LSB), 3)) & " (dec)"
 

@@ -10,7 +10,8 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
 
     ''' <summary>
-    ''' Of these, the shown code sets only drv_no_error and drv_connection_error_at_USB_port.
+    ''' Of these, the shown code sets only drv_no_error and drv_connection_error_at_USB_port as
+    ''' the error condition.
     ''' </summary>
     Public Enum DRV_Error_Type As Byte
         drv_no_error = &H0
@@ -97,8 +98,9 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
     End Property
 
     ''' <summary>
-    ''' Returns 0 on success, &amp;HFF when nothing set it, 1 on USB connect failure, or the raw
-    ''' connect response. SPI_Frame_ArrayMaxIdx is the last word index, so 0 gives a one-word frame.
+    ''' Returns 0 on success, &amp;HFF when nothing set it, 1 on USB connect failure, 2 on SPI
+    ''' configuration failure, or the raw connect response. SPI_Frame_ArrayMaxIdx is the last word
+    ''' index, so 0 gives a one-word frame.
     ''' </summary>
     Public Function SPI_Driver_Connect(Optional ByVal SPI_Frame_ArrayMaxIdx As Integer = 0,
                               Optional ByVal SPI_BaudRateSetting As Integer = spi_baud_rate_default,
@@ -127,13 +129,13 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
         SPI_Driver_Connect = &HFF                                                                       'DEFAULT VALUE ON ENTRY
 
-        ' Only a full connect creates the ECUSIM object. A frequency-only change with no object
-        ' returns &HFF.
-        If ECUSIM Is Nothing Then                                                                       'IF WE DON'T HAVE A VALID REFERENCE TO AN ECUSIM OBJECT
+        ' Only a full connect creates the ECUSIM object, or connects one kept from a failed
+        ' attempt. A frequency-only change with no connection returns &HFF.
+        If ECUSIM Is Nothing Or Not DRV_USBtoSPI_Interface.Status.Driver_IsConnected Then              'IF WE DON'T HAVE A VALID REFERENCE TO AN ECUSIM OBJECT
             If SPI_Change_Frequency_Only = True Then
                 SPI_Driver_Connect = &HFF
                 Exit Function                                                                           'WE TRY AND CONNECT TO USB ONCE IN WHILE
-            Else
+            ElseIf ECUSIM Is Nothing Then
                 ECUSIM = New AmisEcuSimMkII                                                             'we have to open a channel in this instance
 
             End If
@@ -211,8 +213,6 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
             'we can try for one cycle and one cycle only (config and reconfig)
             Select Case ECUSIM_USB_tmp_result
 
-                ' Also reached when ECUSIM already existed, since ECUSIM_USB_tmp_result then keeps
-                ' its default 0.
                 Case &H0                                                                                    'we open a new instance session. connection
 
                     ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudate,                                       'EstablishSPI COnfig
@@ -224,6 +224,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                     If _ECUSIM_USB_CONFIGURE_RESPONSE_OUT <> &H0 Then                                       'if SPI config failed we attempt to disconnect then reconfig
 
                         ECUSIM.EcuSim_Disconnect(_ECUSIM_USB_CONFIGURE_RESPONSE_OUT)
+                        ECUSIM.EcuSim_Connect(_ECUSIM_CONFIG_RESPONSE_OUT)
 
                         ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudate,
                                                  SPI_ConfigParam_WordSize,
@@ -234,8 +235,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
                     End If
 
-                    ' Success is kept only in Status. The result stays the connect response for a
-                    ' new ECUSIM object, or &HFF when ECUSIM already existed before the call.
+                    ' Success is kept only in Status. The result stays the connect response, 0.
                     If _ECUSIM_USB_CONFIGURE_RESPONSE_OUT = &H0 Then
                         With DRV_USBtoSPI_Interface.Status
                             .Driver_IsConnected = True
@@ -259,6 +259,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                             .Driver_Name = drv__usb_2_spi_name_on_error
                             .Driver_ErrorCondition = DRV_Error_Type.drv_connection_error_at_USB_port
                         End With
+                        SPI_Driver_Connect = DRV_Error_Type.drv_connection_error_at_SPI_config
 
                     End If
 
@@ -334,9 +335,8 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
     End Sub
 
     ''' <summary>
-    ''' Needs the arrays allocated by SPI_Driver_Buffer_Init. The same index runs over both sizes,
-    ''' so with a last index of 3, bytes 0..3 of the 8-bit arrays are zeroed and bytes 4..7 are left
-    ''' as they are.
+    ''' Needs the arrays allocated by SPI_Driver_Buffer_Init. Each word index also zeroes its two
+    ''' bytes, so with a last index of 3, bytes 0..7 of the 8-bit arrays are zeroed.
     ''' </summary>
     Sub SPI_Driver_Buffer_Clear()
 
@@ -344,19 +344,21 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
             Me.DRV_USBtoSPI_Interface.Buffer.Rx_Array_16bit(iINDEX) = 0
             Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_16bit(iINDEX) = 0
-            Me.DRV_USBtoSPI_Interface.Buffer.Rx_Array_08bit(iINDEX) = 0
-            Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_08bit(iINDEX) = 0
+            Me.DRV_USBtoSPI_Interface.Buffer.Rx_Array_08bit(iINDEX * 2) = 0
+            Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_08bit(iINDEX * 2) = 0
+            Me.DRV_USBtoSPI_Interface.Buffer.Rx_Array_08bit((iINDEX * 2) + 1) = 0
+            Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_08bit((iINDEX * 2) + 1) = 0
 
         Next
     End Sub
 
     ''' <summary>
-    ''' Returns &amp;HFF when disconnected, 3 when no frame size is set, and 0 otherwise. The
-    ''' device's InterfaceError is not passed back.
+    ''' Returns &amp;HFF when disconnected, 3 when no frame size is set, and otherwise the device's
+    ''' InterfaceError, 0 on success.
     ''' </summary>
     Function SPI_TRANSFER_DATA(Optional ByVal NullTransferOption As Boolean = False,
-                               Optional ByVal RxLastWord As Integer = 0,
-                               Optional ByVal RxLastByte As Byte = Nothing) As Byte
+                               Optional ByRef RxLastWord As Integer = 0,
+                               Optional ByRef RxLastByte As Byte = Nothing) As Byte
         Dim InterfaceError As Byte
         Dim NUL_16bit_Array As Integer()                                                                'create a (dynamic) array that contains only 0's
         Dim NUL_08bit_Array As Byte()
@@ -420,7 +422,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                 'do nothing parameter is out of bounds
 
         End Select
-        Return &H0
+        Return InterfaceError
 
     End Function        'unsure if there is side effect due to odd to even value
 

@@ -19,12 +19,12 @@ Public Class Frm_GUI_Main_Interface
         TT_01.ShowAlways = True
 
     End Sub
-    Private Sub Frm_GUI_Main_Interface_closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.FormClosed
+    Private Sub Frm_GUI_Main_Interface_closed(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim R_Byte As Byte
         Dim MSGResult As MsgBoxResult
 
         MSGResult = MsgBox("Do you really want to close the application?", MsgBoxStyle.OkCancel, "SAMPLECHIP INC - NCV70501 Stepper Motor Driver - SWAS GUI")
-        ' The interface is only disconnected when the user answers OK.
+        ' The interface is only disconnected when the user answers OK; Cancel keeps the window open.
         If MSGResult = MsgBoxResult.Ok Then
             Btn_COMM_SPI_FREQUENCY_SET.Enabled = False
             ' A nonzero return means the USB to SPI board did not close cleanly. It is only
@@ -33,6 +33,8 @@ Public Class Frm_GUI_Main_Interface
             If R_Byte <> 0 Then         'Check USB error
                 MsgBox("USB to SPI Closing error when shutting down GUI", MsgBoxStyle.Information, "SAMPLECHIP INC - NCV70501 Stepper Motor Driver - SWAS GUI")
             End If
+        Else
+            e.Cancel = True
         End If
     End Sub
 

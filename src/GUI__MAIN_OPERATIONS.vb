@@ -27,6 +27,7 @@ Module GUI__MAIN_OPERATIONS
         ''===========================
         ''Initialize GUI - objects:
         Call GUI_Panel_Objects_Initialize()
+        GUI_Setup_Initialization = &H0
 
     End Function
 
@@ -295,7 +296,7 @@ Module GUI__MAIN_OPERATIONS
 
 
             ''------------------------------------------------------------
-            If err_code_app_cmd = &H0 Then
+            If err_code = &H0 Then
                 .TxtBox__APP_NCV705x4_COMM_ERROR.Text = ""
                 .TxtBox__APP_NCV705x4_COMM_ERROR.BackColor = GUI_Object_Txt_Color__WHITE
             Else

@@ -161,10 +161,10 @@ DecError:
                     HexTxt = Microsoft.VisualBasic.Right(InTxt, 2)
                 End If
 
-                If (Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) >= Asc("A") And Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) <= Asc("F")) Or _
-                    (Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) <= 59) And _
-               (Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) >= Asc("A") And Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) <= Asc("F")) Or _
-               (Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) >= 48 And Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) <= 59) Then
+                If ((Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) >= Asc("A") And Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) <= Asc("F")) Or _
+                    (Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) >= 48 And Asc(Microsoft.VisualBasic.Left(HexTxt, 1)) <= 57)) And _
+               ((Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) >= Asc("A") And Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) <= Asc("F")) Or _
+               (Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) >= 48 And Asc(Microsoft.VisualBasic.Right(HexTxt, 1)) <= 57)) Then
 
                     ' The "&H" prefix makes CByte parse the text as hex. Example: "1F" gives 31.
                     OutByte = CByte("&H" & HexTxt)
@@ -271,12 +271,12 @@ BytError:
 
         While Bits <> 0
 
-            ' Tests the low bit, then InNum is shifted right by integer division.
+            ' Tests the low bit, then InNum is shifted right by one bit.
             InNum_bit = InNum And &H1
             If InNum_bit = 1 Then ParityBit = Not ParityBit
 
             'Rotating the Parity cell to the next BIT LOW to HIGH rotation
-            InNum = InNum \ (2 ^ 1)
+            InNum = InNum >> 1
 
             Bits -= 1
         End While
@@ -391,6 +391,7 @@ BinToDec_Error:
         If NBitSplit = 0 Then
             LWordNOut = InputInteger
             HWordNOut = 0
+            Return (CBin(HWordNOut, 16) & "||" & CBin(LWordNOut, 0))
         End If
 
         If (InputInteger < 0) Then
@@ -406,14 +407,14 @@ BinToDec_Error:
         '''''''''''''''''''''''''''''''''''
         'HIGH Bits Order (2^(N) to 2^(15)) )
         Dim HighBits As Long
-        ' The divisor is 2^(NBitSplit-1). Example: NBitSplit 8 splits 300 into 300 \ 128 = 2 and
-        ' 300 Mod 128 = 44.
-        HighBits = UnsignedInputValue \ (2 ^ (NBitSplit - 1))
+        ' The divisor is 2^NBitSplit. Example: NBitSplit 8 splits 300 into 300 \ 256 = 1 and
+        ' 300 Mod 256 = 44.
+        HighBits = UnsignedInputValue \ (2 ^ NBitSplit)
         HWordNOut = HighBits
 
         'LOW Bits Order (2^0 to 2^(N-1) ) ;
         Dim LowBits As Long
-        LowBits = UnsignedInputValue Mod (2 ^ (NBitSplit - 1))
+        LowBits = UnsignedInputValue Mod (2 ^ NBitSplit)
         LWordNOut = LowBits
 
         Return (CBin(HWordNOut, 16 - NBitSplit) & "||" & CBin(LWordNOut, NBitSplit))

@@ -73,6 +73,17 @@ Public Class JobTests
         Assert.Equal(&HA5, ReadRegister(3))
         Assert.Equal(200, ReadRegister(4))
 
+        Form.Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex = 2
+        Form.Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text = "G1"
+        AnswerMessageBox("OK", Sub() Click(Form.Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_NUMBER))
+        Assert.Equal("0  (dec)", Form.Txtbox_SPI_GENERAL_COMM_READOUT_DEC.Text)
+
+        Dim Dropped As Byte
+        USB_SPI_Interface.ECUSIM.EcuSim_Disconnect(Dropped)
+        Form.Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text = "A5"
+        Click(Form.Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST)
+        Assert.Equal("ERR =  6", Form.Txtbox_SPI_GENERAL_COMM_READOUT_DEC.Text)
+
         GUI_SPI_INTERFACE_Disconnect()
         Click(Form.Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST)
         Assert.Equal("ERR =  255", Form.Txtbox_SPI_GENERAL_COMM_READOUT_DEC.Text)
@@ -141,9 +152,15 @@ Public Class JobTests
         Assert.Equal(&H65, ReadRegister(NCV705x4_Memory_ADDR_03__CTRL_EMC_SM))
         Assert.Equal(&HB7, ReadRegister(NCV705x4_Memory_ADDR_01__CTRL_DIR_MOT_STALL))
         Assert.Equal("", Form.TxtBox__APP_NCV705x4_COMM_ERROR.Text)
+        With NCV705x4(0).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL
+            Assert.True(.DIRP_BitVal)
+            Assert.False(.RHBP_BitVal)
+            Assert.True(.MOTEN_BitVal)
+        End With
 
         Click(Form.Btn__APP_NCV705x4_UPDATE_n_DISABLE_MOTOR)
         Assert.Equal(&HA7, ReadRegister(NCV705x4_Memory_ADDR_01__CTRL_DIR_MOT_STALL))
+        Assert.False(NCV705x4(0).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal)
 
         Click(Form.Btn__APP_NCV705x4_SLEEP_MODE)
         Assert.Equal(&H6D, ReadRegister(NCV705x4_Memory_ADDR_03__CTRL_EMC_SM))
@@ -198,6 +215,8 @@ Public Class JobTests
         Assert.Equal("   SPIErr  SHORT  OPEN  TSD  HR", Form.TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_01.Text)
         Assert.Equal("   SHORT_XP_TOP  SHORT_XN_TOP", Form.TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_03.Text)
         Assert.Equal("   PAR_0x1F  OPEN Y  SHORT_YP_TOP", Form.TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_04.Text)
+        Assert.Equal("   BEMF_NegSignBEMF [V] =  .301 (dec)",
+                     NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(&H2A, NCV705x4_Memory_ADDR_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE))
 
         GUI_SPI_INTERFACE_Disconnect()
         Click(Form.Btn__APP_NCV705x4_READ_DIAGNOSTICS_DIAG_01)
@@ -230,13 +249,23 @@ Public Class JobTests
         Click(Form.Btn__APP_NCV705x4_READ_PWM_X)
         Click(Form.Btn__APP_NCV705x4_READ_PWM_Y)
         Assert.Equal(" 20 (dec)  =  64.5 (%)", Form.TxtBox__APP_NCV705x4_PWM_X.Text)
-        Assert.Equal(" 31 (dec)  =  100 (%)", Form.TxtBox__APP_NCV705x4_PWM_Y.Text)
+        Assert.Equal("TOPY SIGNY  31 (dec)  =  100 (%)", Form.TxtBox__APP_NCV705x4_PWM_Y.Text)
+
+        NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_08__STATUS_PWM_X, &H74)
+        Click(Form.Btn__APP_NCV705x4_READ_PWM_X)
+        Assert.Equal("TOPX SIGNX  20 (dec)  =  64.5 (%)", Form.TxtBox__APP_NCV705x4_PWM_X.Text)
     End Sub
 
     <Fact>
-    Public Sub Close_DisconnectsTheAdapter()
+    Public Sub Close_AsksFirstAndDisconnectsTheAdapterOnOk()
+        Dim Form = MainForm()
         Connect()
-        Assert.Equal(0, GUI_SPI_INTERFACE_Disconnect())
+        AnswerMessageBox("Cancel", Sub() Form.Close())
+        Assert.False(Form.IsDisposed)
+        Assert.True(USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.Driver_IsConnected)
+
+        AnswerMessageBox("OK", Sub() Form.Close())
+        Assert.True(Form.IsDisposed)
         Assert.False(USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.Driver_IsConnected)
         Assert.Null(USB_SPI_Interface.ECUSIM)
         Assert.Equal(255, NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_04__CTRL_STTO, 1))

@@ -34,6 +34,15 @@ Public Class RuleTests
         Assert.True(ParityCalcEven(&H45, 8))
         Assert.False(ParityCalcEven(&H3F, 8))
         Assert.False(ParityCalcEven(&H1FF, 8))
+        Assert.True(ParityCalcEven(-3))
+
+        Dim High As Integer, Low As Integer
+        Assert.Equal("00000001||00101100", CInt_To_HL_Words_Nbits(300, High, Low, 8))
+        Assert.Equal(1, High)
+        Assert.Equal(44, Low)
+        CInt_To_HL_Words_Nbits(300, High, Low, 0)
+        Assert.Equal(0, High)
+        Assert.Equal(300, Low)
     End Sub
 
     <Fact>
@@ -41,6 +50,34 @@ Public Class RuleTests
         USB_SPI_Interface = Nothing
         Assert.Equal(0, PHY__USB_SPI_Comm_Init(50))
         Assert.Equal(100, USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.BaudRate)
+    End Sub
+
+    <Fact>
+    Public Sub Driver_ConnectsAgainAfterAFailedConnect()
+        Dim Driver As New DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
+        Driver.ECUSIM = New AmisEcuSimMKIILib.AmisEcuSimMkII        'kept, not connected, as after a failed USB connect
+        Assert.Equal(0, Driver.SPI_Driver_Connect(0, 300))
+        Assert.True(Driver.DRV_USBtoSPI_Interface.Status.Driver_IsConnected)
+    End Sub
+
+    <Fact>
+    Public Sub Driver_HandsBackTheLastAnswerAndClearsWholeFrames()
+        Dim Words As New DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
+        Assert.Equal(0, Words.SPI_Driver_Connect(0, 300))
+        Dim LastWord As Integer
+        Words.SPI_SETUP_BUFFER_FOR_TX(0, &H3081)
+        Words.SPI_TRANSFER_DATA(False, LastWord)
+        Words.SPI_TRANSFER_DATA(True, LastWord)
+        Assert.Equal(&H81, LastWord)
+
+        Dim Bytes As New DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
+        Assert.Equal(0, Bytes.SPI_Driver_Connect(1, 300, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_DataSize_Type.frame_08_bit))
+        Dim LastByte As Byte = &HFF
+        Bytes.SPI_SETUP_BUFFER_FOR_TX(2, &H3042)
+        Bytes.SPI_TRANSFER_DATA(False, , LastByte)
+        Assert.Equal(0, LastByte)
+        Bytes.SPI_SETUP_BUFFER_FOR_TX(0, &H4055, True)
+        Assert.Equal(New Byte() {&H55, &H40, 0, 0}, Bytes.DRV_USBtoSPI_Interface.Buffer.Tx_Array_08bit)
     End Sub
 
     <Fact>
