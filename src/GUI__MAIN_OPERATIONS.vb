@@ -250,6 +250,13 @@ Module GUI__MAIN_OPERATIONS
         With Frm_GUI_Main_Interface
             err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__WRITE_IHOLD_IRUN(CByte(.ComboBox__APP_NCV705x4_IHOLD.SelectedIndex), _
                                                                                 CByte(.ComboBox__APP_NCV705x4_IRUN.SelectedIndex))
+            If err_code = &H0 Then
+                .TxtBox__APP_NCV705x4_COMM_ERROR.Text = ""
+                .TxtBox__APP_NCV705x4_COMM_ERROR.BackColor = GUI_Object_Txt_Color__WHITE
+            Else
+                .TxtBox__APP_NCV705x4_COMM_ERROR.Text = "Last CMD Error"
+                .TxtBox__APP_NCV705x4_COMM_ERROR.BackColor = GUI_Object_Txt_Color__KO
+            End If
         End With
 
     End Sub
