@@ -65,7 +65,6 @@ Module APP__ACTIONS_NCV70501
     Public Function NCV705x4_DEVICE_INTERFACE_Create(ByVal DevicesNum As Byte, Optional ByVal SPIDaisyType As Boolean = False _
                                             ) As Byte
     Dim ThisDevIdx As Byte
-    Dim TMP_ERR_CODE As Byte = 255
 
     'CREATE DEVICES
     If DevicesNum < 1 Then DevicesNum = 1   'Enforce 1 device minimum
@@ -99,9 +98,7 @@ Module APP__ACTIONS_NCV70501
     Next
 
     'EXIT WITH NO ERRORS
-    TMP_ERR_CODE = 0
-    ' Always 0 once the loop completes. The initial 255 never escapes.
-    NCV705x4_DEVICE_INTERFACE_Create = TMP_ERR_CODE
+    NCV705x4_DEVICE_INTERFACE_Create = 0
     End Function
 
     '****************************************************************************************************************************************************
@@ -132,37 +129,35 @@ Module APP__ACTIONS_NCV70501
     Dim TMP_VAR_2 As Integer
     'VERIFY INIT DONE
     If (IsNothing(NCV705x4) = True) Or (IsNothing(USB_SPI_Interface) = True) Then
-        TMP_ERR_CODE = 255
-        Return TMP_ERR_CODE
+        Return 255
     End If
     If (USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.Driver_IsConnected = False) Then
-        TMP_ERR_CODE = 255
-        Return TMP_ERR_CODE
+        Return 255
     End If
 
     'FORMAT SPI_TX_32bit from ICs internal parameters (REG_Addr, REG_Data)
     SPI_TX_32bits = NCV705x4(DeviceID).NCV705x4_WRITE_REG_Format_Frame_16bit(NCV705x4_REG_Addr_Idx, NCV705x4_REG_Data)
 
     'FILL THE TX BUFFER(SetBit_0=1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer))
-    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(1)
+    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1
 
     'TRANSFER SPI Data
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(False)                   'Setbit_1 = 1 if no SPI transfer done 
     ' No early exit: the read step runs even when this transfer failed, and both bits can end up
     ' set.
-    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(2)
+    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 2
 
     'READ SPI DATA
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(True)                       'Setbit_2 = 1 if we read the receive SPI_DATA_Buffer (very fast)
     ' The second transfer call (True) fetches what the adapter received during the first one.
-    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(4)
+    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 4
 
     'READ RX BUFFER AND FILL BYTES (for a 32 bit data read mode)
     If (IsNothing(DeviceAns_16bit) = False) Then
         ' Per the header, this is the answer clocked back during this frame, not the reply to the
         ' register just written.
         TMP_VAR_2 = PHY__USB_SPI_BufferRead_Rx(DeviceID, DeviceAns_16bit, 0, 0)       'Optional parameters look for the LSB and MSB of the 32 bit SPI TX and RX buffers
-        If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(8)       'Setbit_4 = 1 if we cannot read the Register value (RX transfer not done on the SPI RX buffer)
+        If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 8       'Setbit_4 = 1 if we cannot read the Register value (RX transfer not done on the SPI RX buffer)
     End If
 
     'RETURN ERROR CODE
@@ -198,32 +193,29 @@ Module APP__ACTIONS_NCV70501
     Dim TMP_VAR_2 As Integer
     'VERIFY INIT DONE
     If (IsNothing(NCV705x4) = True) Or (IsNothing(USB_SPI_Interface) = True) Then
-        TMP_ERR_CODE = 255
-        Return TMP_ERR_CODE
+        Return 255
     End If
     If (USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.Driver_IsConnected = False) Then
-        TMP_ERR_CODE = 255
-        Return TMP_ERR_CODE
+        Return 255
     End If
 
     'FILL THE TX BUFFER
-    SPI_TX_32bits = CType(NCV70501_REG_Addr_Idx, Integer)                                                   '8 bit register address to read back
     ' The address alone is passed on. The device object builds the read frame, so the frame layout
     ' is kept in one place per device.
-    SPI_TX_32bits = NCV705x4(DeviceID).NCV705x4_READ_REG_Format_Frame_16bit(SPI_TX_32bits)                  'Format the 16 bit SPI data
-    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(1)     'Setbit_0 = 1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer)
+    SPI_TX_32bits = NCV705x4(DeviceID).NCV705x4_READ_REG_Format_Frame_16bit(NCV70501_REG_Addr_Idx)                  'Format the 16 bit SPI data
+    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1     'Setbit_0 = 1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer)
 
     'TRANSFER SPI DATA
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(False)                           'Setbit_1 = 1 if no SPI transfer done 
-    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(2)
+    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 2
 
     'READ SPI DATA
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(True)                        'Setbit_2 = 1 if we read the receive SPI_DATA_Buffer (very fast)
-    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(4)
+    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 4
 
     'READ RX BUFFER AND FILL BYTES (for a 32 bit data read mode)
     TMP_VAR_2 = PHY__USB_SPI_BufferRead_Rx(DeviceID, DeviceAns_16bit, 0, 0)       'Optional parameters look for the LSB and MSB of the 32 bit SPI TX and RX buffers
-    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or CByte(8)       'Setbit_4 = 1 if we cannot read the Register value (RX transfer not done on the SPI RX buffer)
+    If (TMP_VAR_2 <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 8       'Setbit_4 = 1 if we cannot read the Register value (RX transfer not done on the SPI RX buffer)
 
     'RETURN BYTE LSB and MSM
     DeviceAns_LowByte = CByte(DeviceAns_16bit And &HFFI)                                    'LSB
@@ -293,7 +285,7 @@ Module APP__ACTIONS_NCV70501
         End If
 
         'RETRIEVE DATA       
-        MSP_Value = (TMP_VAR_1 And CInt(&H3F))                                                  'MSP Position code
+        MSP_Value = (TMP_VAR_1 And &H3F)                                                  'MSP Position code
         RHBpin = False
         If (TMP_VAR_1 And &H40) <> 0 Then RHBpin = True                                         'decode RHBpin on DIAG BUS
 
@@ -323,14 +315,14 @@ Module APP__ACTIONS_NCV70501
     ' **************************************************************************************************************************************************
     Public Function NCV705x4_APP_CMD__WRITE_IHOLD_IRUN(ByVal IholdIdx As Byte, ByVal IrunIdx As Byte, _
                                                         Optional ByVal DeviceID As Byte = 0) As Byte
-        Dim TMP_VAR_1 As Integer = CInt(IrunIdx)
+        Dim TMP_VAR_1 As Integer
         Dim TMP_ERR_CODE As Byte
         ' Hold index goes in the upper nibble and run index in the lower one, e.g. Ihold=3, Irun=9
         ' gives &H39. Both must be 0..15. Hold bits above the nibble are shifted out of the Byte.
         ' A run index above 15 carries into the hold field, and a sum above 255 overflows the Byte
         ' addition.
-        TMP_VAR_1 = CByte(CByte((IholdIdx << 4I)) + IrunIdx)
-        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_02__CTRL_CURSET, CByte(TMP_VAR_1), DeviceID)
+        TMP_VAR_1 = (IholdIdx << 4) + IrunIdx
+        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_02__CTRL_CURSET, TMP_VAR_1, DeviceID)
         ' The cache is written only after a successful transfer, so it mirrors the last write that
         ' went out without adapter errors.
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_02__CTRL_CURSET.REG_Val = TMP_VAR_1
@@ -355,10 +347,10 @@ Module APP__ACTIONS_NCV70501
                                                            Optional ByVal DeviceID As Byte = 0) As Byte
 
         Dim TMP_ERR_CODE As Byte
-        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_04__CTRL_STTO, CByte(StallTimeout), DeviceID)
+        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_04__CTRL_STTO, StallTimeout, DeviceID)
         ' The timeout byte is written as is, with no field packing. The cache is updated only on
         ' success.
-        If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_04__CTRL_STTO.REG_Val = CByte(StallTimeout)
+        If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_04__CTRL_STTO.REG_Val = StallTimeout
         Return TMP_ERR_CODE
     End Function
 
@@ -392,18 +384,18 @@ Module APP__ACTIONS_NCV70501
         Dim LOCAL_DATA As Integer = 0
 
         'INSERT BITS CLUSTER
-        LOCAL_DATA = CInt(StepMode)
+        LOCAL_DATA = StepMode
         ' Layout is StepMode in bits 0..2, sleep in bit 3 (&H8), EMC slope from bit 4 and DiagEN
         ' in bit 6 (&H40). Example: StepMode=2, slope=1, sleep, diag gives &H02+&H10 Or &H08 Or
         ' &H40 = &H5A. StepMode is added, not masked, so values above 7 reach the sleep bit. Slope
         ' values of 4 and up reach bit 6, the bit DiagEN sets. A total above 255 fails the CByte
         ' below.
-        LOCAL_DATA = CInt(LOCAL_DATA + CByte(EMC_Slope << &H4I))
+        LOCAL_DATA = LOCAL_DATA + (EMC_Slope << 4)
         If (SleepOption = True) Then LOCAL_DATA = LOCAL_DATA Or &H8
-        If (DiagEN = True) Then LOCAL_DATA = LOCAL_DATA Or CInt(&H40)
+        If (DiagEN = True) Then LOCAL_DATA = LOCAL_DATA Or &H40
 
         'CALL THE COMMAND
-        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_03__CTRL_EMC_SM, CByte(LOCAL_DATA), DeviceID)
+        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_03__CTRL_EMC_SM, LOCAL_DATA, DeviceID)
         ' Cached as the packed Integer, only after a successful write.
         If (TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS) Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_03__CTRL_EMC_SM.REG_Val = LOCAL_DATA 'REGISTER IS OK --> NO ERROR
 
@@ -433,14 +425,14 @@ Module APP__ACTIONS_NCV70501
         Dim LOCAL_DATA As Integer = 0
 
         'INSERT BITS CLUSTER in LOCAL_DATA Variable
-        LOCAL_DATA = CInt(LOCAL_DATA + StallThresIdx)                                       'Stall threshold index
+        LOCAL_DATA = LOCAL_DATA + StallThresIdx                                       'Stall threshold index
         If (DIRPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or &H80
         If (RHBPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or &H40
         If (NXTP = True) Then LOCAL_DATA = LOCAL_DATA Or &H20
         If (MOTEN = True) Then LOCAL_DATA = LOCAL_DATA Or &H10
 
         'CALL IC REGISTERS 
-        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_01__CTRL_DIR_MOT_STALL, CByte(LOCAL_DATA), DeviceID)
+        TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_01__CTRL_DIR_MOT_STALL, LOCAL_DATA, DeviceID)
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then
             ' REG_Val holds the full packed byte as written, only on success.
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val = LOCAL_DATA
@@ -616,8 +608,8 @@ Module APP__ACTIONS_NCV70501
                 DecodedStr = DecodedStr & "SIGNX "
             End If
             ' REG_Val keeps the low byte. The PWM field is the 5-bit value 0..31.
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.REG_Val = (DeviceAns_16bit And CInt(&HFF))
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal = (DeviceAns_16bit And CInt(&H1F))
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.REG_Val = (DeviceAns_16bit And &HFF)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal = (DeviceAns_16bit And &H1F)
             ' VB's / is floating-point division, so the duty is not truncated, e.g. 20 gives 64.5
             ' %. Str adds a leading space for non-negative numbers.
             DecodedStr = DecodedStr & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal) & " (dec)  = " & Str(Math.Round(((NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal / 31) * 100), 1)) & " (%)"
@@ -660,8 +652,8 @@ Module APP__ACTIONS_NCV70501
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.SIGN_Y_BitVal = False      'negative phase depends on the electric position of the motor
                 DecodedStr = DecodedStr & "SIGNY "
             End If
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.REG_Val = (DeviceAns_16bit And CInt(&HFF))
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal = (DeviceAns_16bit And CInt(&H1F))
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.REG_Val = (DeviceAns_16bit And &HFF)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal = (DeviceAns_16bit And &H1F)
             ' Same scaling as PWM_X: field 0..31 over 31 gives the percentage, e.g. 31 gives 100
             ' %.
             DecodedStr = DecodedStr & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal) & " (dec)  = " & Str(Math.Round(((NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal / 31) * 100), 1)) & " (%)"
@@ -748,7 +740,7 @@ Module APP__ACTIONS_NCV70501
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal = (DeviceAns_16Bit And &H1FI)            'BEMF VALUE
             ' Volts = code * 2.41 / 40, e.g. code 10 gives 0.6025 V and code 31 gives about 1.868
             ' V.
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal_REAL_V = CType((NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal * 2.41 / 40), Single)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal_REAL_V = NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal * 2.41 / 40
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMFSIGN_NEG_BitVal = True      'Negative SIGN BEMF
             ' Bit 5 set means negative BEMF. The flag defaults to True and is cleared only when
             ' the bit is 0.
@@ -756,7 +748,7 @@ Module APP__ACTIONS_NCV70501
             ' Str adds a leading space for non-negative values, so the text reads "BEMF=
             ' 10(dec)".
             DecodedStr = DecodedStr & "; BEMF= " & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal) & "(dec)"
-            DecodedStr = DecodedStr & " = " & Str(Math.Round(CType(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal_REAL_V, Double), 3)) & " [V]"
+            DecodedStr = DecodedStr & " = " & Str(Math.Round(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal_REAL_V, 3)) & " [V]"
             If NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMFSIGN_NEG_BitVal = False Then
                 DecodedStr = DecodedStr & " /SIGN(+)"
             Else : DecodedStr = DecodedStr & " /SIGN(-)"
@@ -799,43 +791,43 @@ Module APP__ACTIONS_NCV70501
             ' not decoded for the open/short registers.
             Case NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And CInt(&H80)) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1F"
-                If (REGVal And CInt(&H40)) <> 0 Then DecodedStr = DecodedStr & "  OPEN Y"
-                If (REGVal And CInt(&H8)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_BOT"
-                If (REGVal And CInt(&H2)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_TOP"
-                If (REGVal And CInt(&H4)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_BOT"
-                If (REGVal And CInt(&H1)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_TOP"
+                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1F"
+                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  OPEN Y"
+                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_BOT"
+                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_TOP"
+                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_BOT"
+                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_TOP"
 
             Case NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And CInt(&H80)) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1E"
-                If (REGVal And CInt(&H40)) <> 0 Then DecodedStr = DecodedStr & "  OPEN X"
-                If (REGVal And CInt(&H8)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_BOT"
-                If (REGVal And CInt(&H2)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_TOP"
-                If (REGVal And CInt(&H4)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_BOT"
-                If (REGVal And CInt(&H1)) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_TOP"
+                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1E"
+                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  OPEN X"
+                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_BOT"
+                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_TOP"
+                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_BOT"
+                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_TOP"
 
             Case NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And CInt(&H80)) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x08"
-                If (REGVal And CInt(&H40)) <> 0 Then DecodedStr = DecodedStr & "  SPIErr"
-                If (REGVal And CInt(&H20)) <> 0 Then DecodedStr = DecodedStr & "  SHORT"           'Datasheet get wrong, SHORT AND OPEN are reversed
-                If (REGVal And CInt(&H10)) <> 0 Then DecodedStr = DecodedStr & "  OPEN"            'Datasheet get wrong, SHORT AND OPEN are reversed
-                If (REGVal And CInt(&H8)) <> 0 Then DecodedStr = DecodedStr & "  TSD"
-                If (REGVal And CInt(&H4)) <> 0 Then DecodedStr = DecodedStr & "  TW"
-                If (REGVal And CInt(&H2)) <> 0 Then DecodedStr = DecodedStr & "  STALL"
-                If (REGVal And CInt(&H1)) <> 0 Then DecodedStr = DecodedStr & "  HR"
+                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x08"
+                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  SPIErr"
+                If (REGVal And &H20) <> 0 Then DecodedStr = DecodedStr & "  SHORT"           'Datasheet get wrong, SHORT AND OPEN are reversed
+                If (REGVal And &H10) <> 0 Then DecodedStr = DecodedStr & "  OPEN"            'Datasheet get wrong, SHORT AND OPEN are reversed
+                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  TSD"
+                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  TW"
+                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  STALL"
+                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  HR"
 
             Case NCV705x4_Memory_ADDR_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And CInt(&H80)) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x0B"
+                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x0B"
                 ' Bit 5 is the BEMF sign, matching the sign handling in
                 ' NCV705x4_APP_CMD__READ_BEMF_DIRpin.
-                If (REGVal And CInt(&H20)) <> 0 Then DecodedStr = DecodedStr & "  BEMF_NegSign"
+                If (REGVal And &H20) <> 0 Then DecodedStr = DecodedStr & "  BEMF_NegSign"
                 DAC_LSB = 0.5
-                TMP_VAR_I = REGVal And CInt(&H1F)
-                DAC_LSB = CSng(DAC_LSB * (4 * TMP_VAR_I * 2.41) / 160)
-                DecodedStr = DecodedStr & "BEMF [V] = " & Str(Math.Round(CDbl(DAC_LSB), 3)) & " (dec)"
+                TMP_VAR_I = REGVal And &H1F
+                DAC_LSB = DAC_LSB * (4 * TMP_VAR_I * 2.41) / 160
+                DecodedStr = DecodedStr & "BEMF [V] = " & Str(Math.Round(DAC_LSB, 3)) & " (dec)"
 
             ' Any other register index falls through and returns the default string.
             Case Else

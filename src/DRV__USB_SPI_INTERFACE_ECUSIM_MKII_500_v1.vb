@@ -114,13 +114,6 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         Dim _ECUSIM_USB_CONFIGURE_RESPONSE_OUT As Byte                                                  'from events
         '***********************************************************************************************
 
-        Const drv__usb_2_spi_name As String = "DRV NAME: ECUSIM MKII 500"                               'SPI CONFIG PARAMETERS SET AS CONSTS PER DRIVER
-        Const drv__usb_2_spi_name_on_error As String = "USB to SPI CONNECTION FAILURE"
-        ' These local consts hide the class-level ones of the same name, so a limit changed at
-        ' class level has no effect here.
-        Const spi_baud_rate_max_val As Integer = 1000                                                   'SPI_BAUDRATE MAX LIMIT, other values get cut off
-        Const spi_baud_rate_min_val As Integer = 100
-        Const spi_baud_rate_default As Integer = 200
         Dim SPI_ConfigParam_Baudate As Integer
         Dim SPI_ConfigParam_ClockPolarity As AmisEcuSimMKIILib.SPI_IdleClockStatus                      '***********************************************************************************************
         Dim SPI_ConfigParam_ClockPhase As AmisEcuSimMKIILib.SPI_ActiveEdge
@@ -381,8 +374,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                 If NullTransferOption = False Then                                                      'NORMAL TX/RX MODE (TRANSFER W/LAST BYTE RO ZeRO)
 
                     ECUSIM.EcuSim_Master_Request_Word_Transfer(
-                                                                CType(Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_16bit,
-                                                                      Integer()),
+                                                                Me.DRV_USBtoSPI_Interface.Buffer.Tx_Array_16bit,
                                                                 Me.DRV_USBtoSPI_Interface.Buffer.Rx_Array_16bit,
                                                                 InterfaceError)
 

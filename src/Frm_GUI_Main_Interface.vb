@@ -70,7 +70,7 @@ Public Class Frm_GUI_Main_Interface
 
         ' Only the low 8 bits of the converted value are kept. For example, 419 (0x1A3) is written
         ' as 163 (0xA3).
-        RegisterData = (CONV_TxtToByte(Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text, Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex) And CByte(&HFF))
+        RegisterData = (CONV_TxtToByte(Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text, Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex) And &HFF)
 
         ReadBackErr = NCV705x4_WRITE_REG(RegisterAddress, RegisterData, 0, 0, ReadBackData)
 
@@ -112,7 +112,7 @@ Public Class Frm_GUI_Main_Interface
 
         ' The data comes from the same text box and format list as WRITE to ADDR LIST, so both
         ' write buttons send the same value.
-        RegisterData = (CONV_TxtToByte(Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text, Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex) And CByte(&HFF))
+        RegisterData = (CONV_TxtToByte(Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_DATA.Text, Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex) And &HFF)
 
         ReadBackErr = NCV705x4_WRITE_REG(RegisterAddress, RegisterData, 0, 0, ReadBackData)
 

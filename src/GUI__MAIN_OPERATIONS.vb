@@ -50,7 +50,7 @@ Module GUI__MAIN_OPERATIONS
 
             Case &H0
                 ''-->comm connected
-                GUI_SPI_INTERFACE_Connect = APP__ACTIONS_NCV70501.NCV705x4_DEVICE_INTERFACE_Create(CByte(NCV705x4_devices_in_application), False)
+                GUI_SPI_INTERFACE_Connect = APP__ACTIONS_NCV70501.NCV705x4_DEVICE_INTERFACE_Create(NCV705x4_devices_in_application, False)
 
                 Dim USB_to_SPI_device_name As String = PHY__USB_SPI_BOARD_Communication.USB_SPI_Interface.DRV_USBtoSPI_Interface.Status.Driver_Name
                 With Frm_GUI_Main_Interface
@@ -62,7 +62,7 @@ Module GUI__MAIN_OPERATIONS
                 MsgBox("USB to SPI Communicator Connected" + vbCrLf + _
                        USB_to_SPI_device_name + ".", _
                        MsgBoxStyle.Information, GUI_msgbox_title)
-                GUI_SPI_INTERFACE_Connect = CByte(&H0)
+                GUI_SPI_INTERFACE_Connect = &H0
 
             Case Else
                 ''-->can't find the comm interface
@@ -121,9 +121,8 @@ Module GUI__MAIN_OPERATIONS
                 .SelectedIndex = 0
             End With
 
-            ' CStr of the Short literal 0S gives "0".
-            .Txtbox_SPI_GENERAL_COMM_READ_from_ADDR_NUM.Text = CStr(0S)
-            .Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_NUM.Text = CStr(0S)
+            .Txtbox_SPI_GENERAL_COMM_READ_from_ADDR_NUM.Text = "0"
+            .Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_NUM.Text = "0"
             .Txtbox_SPI_GENERAL_COMM_READOUT_BIN.Text = ""
             .Txtbox_SPI_GENERAL_COMM_READOUT_DEC.Text = ""
             .Txtbox_SPI_GENERAL_COMM_READOUT_HEX.Text = ""
@@ -329,8 +328,8 @@ Module GUI__MAIN_OPERATIONS
             '''Covert & Initializations:
 
             If .TxtBox__APP_NCV705x4_STALL_TIMEOUT.Text = "" Then
-                ' CStr(&H0I) is "0", so an empty box sends a timeout of 0.
-                .TxtBox__APP_NCV705x4_STALL_TIMEOUT.Text = CStr(&H0I)
+                ' An empty box sends a timeout of 0.
+                .TxtBox__APP_NCV705x4_STALL_TIMEOUT.Text = "0"
             End If
 
             ''Check TxtBox__APP_NCV705x4_STALL_TIMEOUT value
@@ -431,7 +430,7 @@ Module GUI__MAIN_OPERATIONS
         Dim temp_reg_val As Int32
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_01(temp_reg_val, temp_reg_val_byte)
-        If err_code = CByte(&H0) Then
+        If err_code = &H0 Then
             ' This decodes the byte output, not the Int32 one, with the same &H5 index used for
             ' REG_05 in the read-all routine. On a read error the result is empty text.
             info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &H5, , DeviceID)
@@ -451,7 +450,7 @@ Module GUI__MAIN_OPERATIONS
         Dim temp_reg_val As Int32
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_03(temp_reg_val, temp_reg_val_byte)
-        If err_code = CByte(&H0) Then
+        If err_code = &H0 Then
             ' &HA is register 10, the X open/short status. On a read error the result is empty
             ' text.
             info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &HA, , DeviceID)
@@ -471,7 +470,7 @@ Module GUI__MAIN_OPERATIONS
         Dim temp_reg_val As Int32
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_04(temp_reg_val, temp_reg_val_byte)
-        If err_code = CByte(&H0) Then
+        If err_code = &H0 Then
             ' &HB is register 11, the Y open/short status. On a read error the result is empty
             ' text.
             info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &HB, , DeviceID)
@@ -496,7 +495,7 @@ Module GUI__MAIN_OPERATIONS
 
         ' On any nonzero code the text filled in by the read is dropped and empty text is
         ' returned.
-        If err_code = CByte(&H0) Then
+        If err_code = &H0 Then
             GUI__APPLICATION_WINDOW_NCV70501_READ_BEMF_DIRpin = info_txt
         Else
             GUI__APPLICATION_WINDOW_NCV70501_READ_BEMF_DIRpin = ""
@@ -556,7 +555,7 @@ Module GUI__MAIN_OPERATIONS
         ' This recreates the device interface with &H3 in place of
         ' NCV705x4_devices_in_application. The result goes to test_2, and the function always
         ' returns 0.
-        new_number_of_devices = CByte(&H3)  ''New number of devices in chain
+        new_number_of_devices = &H3  ''New number of devices in chain
         test_2 = APP__ACTIONS_NCV70501.NCV705x4_DEVICE_INTERFACE_Create(new_number_of_devices, False)  ''Create New Device Interface
 
         GUI_DEBUG_Procedure_01 = err_code

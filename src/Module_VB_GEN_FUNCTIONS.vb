@@ -64,7 +64,7 @@ Module Module_VB_GEN_FUNCTIONS
         Dim Local_var As Long
 
         Local_var = REG_To_Write
-        Local_var = Local_var * 4096 + CLng(REG_To_Read) * 256 + Data_To_Write
+        Local_var = Local_var * 4096 + REG_To_Read * 256 + Data_To_Write
 
         If Local_var > &H7FFFL Then Local_var = Local_var - &H10000L
 
@@ -110,7 +110,7 @@ Module Module_VB_GEN_FUNCTIONS
 
         Dim OutByte As Byte = 0
         If InTxt = "" Then
-            InTxt = CStr(0)
+            InTxt = "0"
         End If
         Select Case SelConvIdx
             Case 0 :
@@ -267,7 +267,7 @@ BytError:
         '########################################################################################
 
         Dim InNum_bit As Long
-        Dim ParityBit As Boolean = 0
+        Dim ParityBit As Boolean = False
 
         While Bits <> 0
 

@@ -21,11 +21,7 @@ Module PHY__USB_SPI_BOARD_Communication
             USB_SPI_Interface = New DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         End If
 
-        Dim Connection_Init As Byte = USB_SPI_Interface.SPI_Driver_Connect(0, SPI_Frequency_kHz, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_DataSize_Type.frame_16_bit, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_clock_polarity_Type.spi_clk_polarity_low, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_clock_phase_Type.spi_clk_phase_rising, False)
-
-        PHY__USB_SPI_Comm_Init = Connection_Init
-
-        Exit Function
+        Return USB_SPI_Interface.SPI_Driver_Connect(0, SPI_Frequency_kHz, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_DataSize_Type.frame_16_bit, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_clock_polarity_Type.spi_clk_polarity_low, DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1.DRV_SPI_clock_phase_Type.spi_clk_phase_rising, False)
 
 
     End Function
