@@ -121,7 +121,7 @@ Module APP__ACTIONS_NCV70501
     Public Function NCV705x4_WRITE_REG(ByVal NCV705x4_REG_Addr_Idx As Byte, ByVal NCV705x4_REG_Data As Byte, _
                                        Optional ByVal DeviceID As Byte = 0, Optional ByVal ReadBackCounter As Byte = 0, Optional ByRef DeviceAns_16bit As Integer = 0 _
                                       ) As Byte
-    Dim SPI_TX_32bits As Integer
+    Dim SPI_TX_16bits As Integer
     ' Error bits accumulate: 1 = TX setup, 2 = transfer, 4 = receive read, 8 = RX buffer read. 255
     ' means not ready. The later steps still run after an earlier one fails, so the caller sees
     ' every stage that failed.
@@ -135,11 +135,11 @@ Module APP__ACTIONS_NCV70501
         Return 255
     End If
 
-    'FORMAT SPI_TX_32bit from ICs internal parameters (REG_Addr, REG_Data)
-    SPI_TX_32bits = NCV705x4(DeviceID).NCV705x4_WRITE_REG_Format_Frame_16bit(NCV705x4_REG_Addr_Idx, NCV705x4_REG_Data)
+    'FORMAT SPI_TX_16bits from ICs internal parameters (REG_Addr, REG_Data)
+    SPI_TX_16bits = NCV705x4(DeviceID).NCV705x4_WRITE_REG_Format_Frame_16bit(NCV705x4_REG_Addr_Idx, NCV705x4_REG_Data)
 
     'FILL THE TX BUFFER(SetBit_0=1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer))
-    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1
+    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_16bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1
 
     'TRANSFER SPI Data
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(False)                   'Setbit_1 = 1 if no SPI transfer done 
@@ -186,7 +186,7 @@ Module APP__ACTIONS_NCV70501
                                       Optional ByVal DeviceID As Byte = 0, _
                                       Optional ByRef DeviceAns_HighByte As Byte = 0, Optional ByRef DeviceAns_LowByte As Byte = 0 _
                                       ) As Byte
-    Dim SPI_TX_32bits As Integer
+    Dim SPI_TX_16bits As Integer
     ' Starts at 0 (Byte default), so only the stage bits Or'ed in below can make the result
     ' non-zero.
     Dim TMP_ERR_CODE As Byte
@@ -202,8 +202,8 @@ Module APP__ACTIONS_NCV70501
     'FILL THE TX BUFFER
     ' The address alone is passed on. The device object builds the read frame, so the frame layout
     ' is kept in one place per device.
-    SPI_TX_32bits = NCV705x4(DeviceID).NCV705x4_READ_REG_Format_Frame_16bit(NCV70501_REG_Addr_Idx)                  'Format the 16 bit SPI data
-    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_32bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1     'Setbit_0 = 1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer)
+    SPI_TX_16bits = NCV705x4(DeviceID).NCV705x4_READ_REG_Format_Frame_16bit(NCV70501_REG_Addr_Idx)                  'Format the 16 bit SPI data
+    If (PHY__USB_SPI_BufferSetup_Tx(DeviceID, SPI_TX_16bits) <> 0) Then TMP_ERR_CODE = TMP_ERR_CODE Or 1     'Setbit_0 = 1 if we cannot read the Device Maxx ID (TX transfer not prepared on the SPI TX buffer)
 
     'TRANSFER SPI DATA
     TMP_VAR_2 = PHY__USB_SPI_Transfer_Data(False)                           'Setbit_1 = 1 if no SPI transfer done 
@@ -259,19 +259,19 @@ Module APP__ACTIONS_NCV70501
         Optional ByVal DeviceID As Byte = 0 _
                                                   ) As Byte
         Dim TMP_ERR_CODE As Byte
-        Dim LOCA_INT As Integer
+        Dim DeviceAns_16bit As Integer
         Dim TMP_VAR_1 As Integer
         Dim NewParity As Boolean
         'EXECUTE DIAG READ COMMAND AND RETURN IF error
-        TMP_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_06__STATUS_RHBpin_MICRO_STEP_POSITION, LOCA_INT, DeviceID)
+        TMP_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_06__STATUS_RHBpin_MICRO_STEP_POSITION, DeviceAns_16bit, DeviceID)
         ' On an SPI error the stage bits go back unchanged and the cached register fields are left
         ' untouched.
         If TMP_ERR_CODE <> APP_CORE__ERR_CODE_SUCCESS Then Return TMP_ERR_CODE
 
         'RETRIEVE PARITY BIT (from MSB) AND COMPARE TO THE CALC PARITY ON 7 DATA FIELD BIT
-        If (LOCA_INT And &H80) = &H80 Then ParityBitHigh = True
+        If (DeviceAns_16bit And &H80) = &H80 Then ParityBitHigh = True
         ' Bit 7 is the parity bit. Bits 6..0 are the data covered by the parity check.
-        TMP_VAR_1 = LOCA_INT And &H7FI
+        TMP_VAR_1 = DeviceAns_16bit And &H7FI
         NewParity = ParityCalcEven(TMP_VAR_1, 8)
         ' VB gives Not higher precedence than And, and And higher than Or, so this reads (ParityEN
         ' And same) Or (Not ParityEN And different). With ParityEN set, a received bit equal to
@@ -290,7 +290,7 @@ Module APP__ACTIONS_NCV70501
         If (TMP_VAR_1 And &H40) <> 0 Then RHBpin = True                                         'decode RHBpin on DIAG BUS
 
         'UPDATE CLASS FIELDS 
-        NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.REG_Val = LOCA_INT And &HFFI
+        NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.REG_Val = DeviceAns_16bit And &HFFI
         NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.MSP_FldVal = TMP_VAR_1
         NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.RHBpin_Bit = RHBpin
         Return APP_CORE__ERR_CODE_SUCCESS
@@ -474,21 +474,19 @@ Module APP__ACTIONS_NCV70501
         Dim TMP_ERR_CODE As Byte
         Dim RD_ERR_CODE As Byte
         Dim RD_INTEGER As Integer
-        ' Receives the low byte, because it is passed in the DeviceAns_LowByte position of
-        ' NCV70501_READ_REG.
-        Dim RD_ID As Byte
+        Dim RD_LOW_BYTE As Byte
         'EXECUTE DIAG READ COMMANDS AND COLLECT THE ERRORS
-        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y, RD_INTEGER, DeviceID, , RD_ID)
+        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y, RD_INTEGER, DeviceID, , RD_LOW_BYTE)
         TMP_ERR_CODE = TMP_ERR_CODE Or RD_ERR_CODE
         ' A failed read leaves the previously cached value in place. Only successful reads refresh
         ' each register.
-        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_11__STATUS_OPEN_SHORTS_Y.REG_Val = RD_ID
-        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X, RD_INTEGER, DeviceID, , RD_ID)
+        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_11__STATUS_OPEN_SHORTS_Y.REG_Val = RD_LOW_BYTE
+        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X, RD_INTEGER, DeviceID, , RD_LOW_BYTE)
         TMP_ERR_CODE = TMP_ERR_CODE Or RD_ERR_CODE
-        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_10__STATUS_OPEN_SHORTS_X.REG_Val = RD_ID
-        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS, RD_INTEGER, DeviceID, , RD_ID)
+        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_10__STATUS_OPEN_SHORTS_X.REG_Val = RD_LOW_BYTE
+        RD_ERR_CODE = NCV70501_READ_REG(NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS, RD_INTEGER, DeviceID, , RD_LOW_BYTE)
         TMP_ERR_CODE = TMP_ERR_CODE Or RD_ERR_CODE
-        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_05__STATUS_GENERAL_ERRORS.REG_Val = RD_ID
+        If RD_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_05__STATUS_GENERAL_ERRORS.REG_Val = RD_LOW_BYTE
         Return TMP_ERR_CODE
     End Function
 

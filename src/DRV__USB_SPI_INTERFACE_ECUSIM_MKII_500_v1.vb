@@ -114,7 +114,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         Dim _ECUSIM_USB_CONFIGURE_RESPONSE_OUT As Byte                                                  'from events
         '***********************************************************************************************
 
-        Dim SPI_ConfigParam_Baudate As Integer
+        Dim SPI_ConfigParam_Baudrate As Integer
         Dim SPI_ConfigParam_ClockPolarity As AmisEcuSimMKIILib.SPI_IdleClockStatus                      '***********************************************************************************************
         Dim SPI_ConfigParam_ClockPhase As AmisEcuSimMKIILib.SPI_ActiveEdge
         Dim SPI_ConfigParam_WordSize As AmisEcuSimMKIILib.SPI_WordLength
@@ -154,7 +154,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         If SPI_BaudRateSetting < spi_baud_rate_min_val Then
             SPI_BaudRateSetting = spi_baud_rate_min_val
         End If
-        SPI_ConfigParam_Baudate = SPI_BaudRateSetting
+        SPI_ConfigParam_Baudrate = SPI_BaudRateSetting
         ' Status.SPI_DataSize later stores the caller's value, not this mapping. A connect with
         ' no_frame_size_selected sets the hardware to 16 bit, and SPI_TRANSFER_DATA then returns
         ' 3.
@@ -188,7 +188,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         If DRV_USBtoSPI_Interface.Status.Driver_IsConnected = True Then                                 'assuming a buffer has been previously opened
 
             If SPI_Change_Frequency_Only = True Then                                                    'we're just trying to change the frequency
-                ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudate,
+                ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudrate,
                                          SPI_ConfigParam_WordSize,
                                          SPI_ConfigParam_ClockPhase,
                                          SPI_ConfigParam_ClockPolarity,
@@ -208,7 +208,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
                 Case &H0                                                                                    'we open a new instance session. connection
 
-                    ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudate,                                       'EstablishSPI COnfig
+                    ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudrate,                                       'EstablishSPI COnfig
                                              SPI_ConfigParam_WordSize,
                                              SPI_ConfigParam_ClockPhase,
                                              SPI_ConfigParam_ClockPolarity,
@@ -219,7 +219,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                         ECUSIM.EcuSim_Disconnect(_ECUSIM_USB_CONFIGURE_RESPONSE_OUT)
                         ECUSIM.EcuSim_Connect(_ECUSIM_CONFIG_RESPONSE_OUT)
 
-                        ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudate,
+                        ECUSIM.EcuSim_Spi_Config(SPI_ConfigParam_Baudrate,
                                                  SPI_ConfigParam_WordSize,
                                                  SPI_ConfigParam_ClockPhase,
                                                  SPI_ConfigParam_ClockPolarity,
@@ -234,7 +234,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                             .Driver_IsConnected = True
                             .Driver_Name = drv__usb_2_spi_name
                             .Driver_ErrorCondition = DRV_Error_Type.drv_no_error
-                            .BaudRate = SPI_ConfigParam_Baudate
+                            .BaudRate = SPI_ConfigParam_Baudrate
                             .SPI_Frame_ArrayMaxIdx = SPI_Frame_ArrayMaxIdx
                             .SPI_DataSize = SPI_WordSize
                             .SPI_ClkPhase = SPI_ClkPhase

@@ -19,7 +19,7 @@ Public Class Frm_GUI_Main_Interface
         TT_01.ShowAlways = True
 
     End Sub
-    Private Sub Frm_GUI_Main_Interface_closed(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub Frm_GUI_Main_Interface_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim R_Byte As Byte
         Dim MSGResult As MsgBoxResult
 
@@ -39,34 +39,31 @@ Public Class Frm_GUI_Main_Interface
     End Sub
 
     Private Sub Btn_SPI_INTERFACE_CONNECT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SPI_INTERFACE_CONNECT.Click
-        Dim R_Byte As Integer
+        Dim SPI_Frequency_kHz As Integer
 
         ' Val reads only the leading number, so "300 [kHz]" gives 300 and text with no number
-        ' gives 0. The result is held in an Integer because the clamp below allows up to 1000,
-        ' more than a Byte can hold.
-        R_Byte = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
-        If R_Byte < 100 Then R_Byte = 100
+        ' gives 0.
+        SPI_Frequency_kHz = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
+        If SPI_Frequency_kHz < 100 Then SPI_Frequency_kHz = 100
         ' Clamp to 100..1000 kHz. For example, "2500" becomes 1000 and "abc" becomes 100.
-        If R_Byte > 1000 Then R_Byte = 1000
+        If SPI_Frequency_kHz > 1000 Then SPI_Frequency_kHz = 1000
         ' Str puts a leading space before positive numbers, giving " 300 [kHz]". Val skips that
         ' space, so the text still parses on the next click. This rewrite raises TextChanged,
         ' which leaves the box in the change colour.
-        Txt_COMM_INTERFACE_BUS_FREQUENCY.Text = Str(R_Byte) + " [kHz]"
+        Txt_COMM_INTERFACE_BUS_FREQUENCY.Text = Str(SPI_Frequency_kHz) + " [kHz]"
 
-        Call GUI_SPI_INTERFACE_Connect(R_Byte)      'SPI USB board connect (at BUS frequency imposed)
+        Call GUI_SPI_INTERFACE_Connect(SPI_Frequency_kHz)      'SPI USB board connect (at BUS frequency imposed)
     End Sub
 
     Private Sub Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST.Click
         Dim RegisterAddress As Integer
         Dim RegisterData As Integer
-        Dim ComboboxSelection As Integer
         Dim ReadBackData As Integer
         Dim ReadBackErr As Byte
 
         ' The list position is used directly as the register address, so the items must stay in
         ' address order starting at 0. With nothing selected, -1 is passed on unchanged.
         RegisterAddress = Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_LIST.SelectedIndex
-        ComboboxSelection = Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex           'Get combobox selection
 
         ' Only the low 8 bits of the converted value are kept. For example, 419 (0x1A3) is written
         ' as 163 (0xA3).
@@ -94,7 +91,6 @@ Public Class Frm_GUI_Main_Interface
     Private Sub Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_NUMBER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_SPI_GENERAL_COMM_WRITE_to_ADDR_NUMBER.Click
         Dim RegisterAddress As Integer
         Dim RegisterData As Integer
-        Dim ComboboxSelection As Integer
         Dim ReadBackData As Integer
         Dim ReadBackErr As Byte
 
@@ -107,8 +103,6 @@ Public Class Frm_GUI_Main_Interface
         ' is rewritten so it shows the address actually used.
         If RegisterAddress > 17 Then RegisterAddress = 17     'Limit value
         Txtbox_SPI_GENERAL_COMM_WRITE_to_ADDR_NUM.Text = CStr(RegisterAddress)
-
-        ComboboxSelection = Combobox_SPI_GENERAL_COMM_WRITE_to_ADDR_FORMAT.SelectedIndex           'Get combobox selection
 
         ' The data comes from the same text box and format list as WRITE to ADDR LIST, so both
         ' write buttons send the same value.
@@ -138,18 +132,18 @@ Public Class Frm_GUI_Main_Interface
     End Sub
 
     Private Sub Btn_COMM_SPI_FREQUENCY_SET_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_COMM_SPI_FREQUENCY_SET.Click
-        Dim R_Byte As Integer
+        Dim SPI_Frequency_kHz As Integer
         Dim ReadBackError As Byte
 
-        R_Byte = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
+        SPI_Frequency_kHz = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
 
-        If R_Byte < 100 Then R_Byte = 100
-        If R_Byte > 1000 Then R_Byte = 1000
+        If SPI_Frequency_kHz < 100 Then SPI_Frequency_kHz = 100
+        If SPI_Frequency_kHz > 1000 Then SPI_Frequency_kHz = 1000
         ' The text has to be rewritten before the colour is set below. Otherwise TextChanged would
         ' replace the OK/KO colour with the change colour.
-        Txt_COMM_INTERFACE_BUS_FREQUENCY.Text = Str(R_Byte) + " [kHz]"
+        Txt_COMM_INTERFACE_BUS_FREQUENCY.Text = Str(SPI_Frequency_kHz) + " [kHz]"
 
-        ReadBackError = PHY__USB_SPI_Comm_Frequency_Change(R_Byte)
+        ReadBackError = PHY__USB_SPI_Comm_Frequency_Change(SPI_Frequency_kHz)
 
         ' A zero return means the frequency change succeeded. Any other value marks the box with
         ' the error colour.
@@ -165,12 +159,12 @@ Public Class Frm_GUI_Main_Interface
         Dim RegisterAddress As Integer
         Dim RegisterData As Integer
         Dim ErrorStat As Byte
-        Dim ReadBackerr As Byte = 0
-        Dim ReadBackStat As Byte = 0
+        Dim ReadBackHighByte As Byte = 0
+        Dim ReadBackLowByte As Byte = 0
 
         RegisterAddress = Combobox_SPI_GENERAL_COMM_READ_from_ADDR_LIST.SelectedIndex         'Get combobox selection
 
-        ErrorStat = NCV70501_READ_REG(RegisterAddress, RegisterData, 0, ReadBackerr, ReadBackStat)
+        ErrorStat = NCV70501_READ_REG(RegisterAddress, RegisterData, 0, ReadBackHighByte, ReadBackLowByte)
 
         ' A nonzero ErrorStat replaces all three readouts with the error code, so none of them
         ' shows stale data.
@@ -190,8 +184,8 @@ Public Class Frm_GUI_Main_Interface
         Dim RegisterAddress As Integer
         Dim RegisterData As Integer
         Dim ErrorStat As Byte
-        Dim ReadBackerr As Byte = 0
-        Dim ReadBackStat As Byte = 0
+        Dim ReadBackHighByte As Byte = 0
+        Dim ReadBackLowByte As Byte = 0
 
         RegisterAddress = CInt(Val(Txtbox_SPI_GENERAL_COMM_READ_from_ADDR_NUM.Text))          'Get value from Textbox control
 
@@ -201,7 +195,7 @@ Public Class Frm_GUI_Main_Interface
         If RegisterAddress > 17 Then RegisterAddress = 17     'Limit value
         Txtbox_SPI_GENERAL_COMM_READ_from_ADDR_NUM.Text = CStr(RegisterAddress)
 
-        ErrorStat = NCV70501_READ_REG(RegisterAddress, RegisterData, 0, ReadBackerr, ReadBackStat)
+        ErrorStat = NCV70501_READ_REG(RegisterAddress, RegisterData, 0, ReadBackHighByte, ReadBackLowByte)
 
         If ErrorStat = 0 Then
             Txtbox_SPI_GENERAL_COMM_READOUT_DEC.Text = CStr(RegisterData) + "  (dec)"

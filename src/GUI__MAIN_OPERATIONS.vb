@@ -217,10 +217,10 @@ Module GUI__MAIN_OPERATIONS
         Dim txt_temp As String = ""
         Dim Position_MSP As Integer
         Dim Position_RHBpin As Boolean
-        Dim dataread_dir_en_flag As Boolean = False
-        Dim dataread_CamOut_en_flag As Boolean = False
+        Dim parity_error_flag As Boolean = False
+        Dim parity_bit_high_flag As Boolean = False
 
-        err_code = APP__ACTIONS_NCV70501.NCV70501_APP_CMD__READ_MSP_POSITION_RHBpin(Position_MSP, Position_RHBpin, dataread_dir_en_flag, dataread_CamOut_en_flag)
+        err_code = APP__ACTIONS_NCV70501.NCV70501_APP_CMD__READ_MSP_POSITION_RHBpin(Position_MSP, Position_RHBpin, parity_error_flag, parity_bit_high_flag)
 
         With Frm_GUI_Main_Interface
 
@@ -488,10 +488,10 @@ Module GUI__MAIN_OPERATIONS
         Dim info_txt As String = ""
 
         Dim temp_BEMF As Int32 = &H0    ''INIT variable
-        Dim temp_DIR As Byte = &H0      ''INIT variable
-        Dim temp_read_DIRpin As Boolean = True
+        Dim temp_low_byte As Byte = &H0      ''INIT variable
+        Dim read_gain_option As Boolean = True
 
-        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_BEMF_DIRpin(temp_BEMF, temp_DIR, temp_read_DIRpin, info_txt, , DeviceID)
+        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_BEMF_DIRpin(temp_BEMF, temp_low_byte, read_gain_option, info_txt, , DeviceID)
 
         ' On any nonzero code the text filled in by the read is dropped and empty text is
         ' returned.
@@ -509,9 +509,9 @@ Module GUI__MAIN_OPERATIONS
         Dim err_code As Byte = &H0
         Dim info_txt As String = ""
         Dim temp_PWMx As Int32 = &H0
-        Dim temp_DIR As Byte = &H0
+        Dim temp_low_byte As Byte = &H0
 
-        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_PWM_X_VALUE(temp_PWMx, temp_DIR, info_txt, DeviceID)
+        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_PWM_X_VALUE(temp_PWMx, temp_low_byte, info_txt, DeviceID)
 
         If err_code = &H0 Then
             GUI__APPLICATION_WINDOW_NCV705x4_READ_PWM_X_VALUE = info_txt
@@ -527,9 +527,9 @@ Module GUI__MAIN_OPERATIONS
         Dim err_code As Byte = &H0
         Dim info_txt As String = ""
         Dim temp_PWMy As Int32 = &H0
-        Dim temp_DIR As Byte = &H0
+        Dim temp_low_byte As Byte = &H0
 
-        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_PWM_Y_VALUE(temp_PWMy, temp_DIR, info_txt, DeviceID)
+        err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__READ_PWM_Y_VALUE(temp_PWMy, temp_low_byte, info_txt, DeviceID)
 
         If err_code = &H0 Then
             GUI__APPLICATION_WINDOW_NCV705x4_READ_PWM_Y_VALUE = info_txt
