@@ -98,7 +98,7 @@ Module APP__ACTIONS_NCV70501
     Next
 
     'EXIT WITH NO ERRORS
-    NCV705x4_DEVICE_INTERFACE_Create = 0
+    NCV705x4_DEVICE_INTERFACE_Create = APP_CORE__ERR_CODE_SUCCESS
     End Function
 
     '****************************************************************************************************************************************************
@@ -269,7 +269,7 @@ Module APP__ACTIONS_NCV70501
         If TMP_ERR_CODE <> APP_CORE__ERR_CODE_SUCCESS Then Return TMP_ERR_CODE
 
         'RETRIEVE PARITY BIT (from MSB) AND COMPARE TO THE CALC PARITY ON 7 DATA FIELD BIT
-        If (DeviceAns_16bit And &H80) = &H80 Then ParityBitHigh = True
+        If (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION__TYPE.bitmask_PARITY) = APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION__TYPE.bitmask_PARITY Then ParityBitHigh = True
         ' Bit 7 is the parity bit. Bits 6..0 are the data covered by the parity check.
         TMP_VAR_1 = DeviceAns_16bit And &H7FI
         NewParity = ParityCalcEven(TMP_VAR_1, 8)
@@ -285,12 +285,12 @@ Module APP__ACTIONS_NCV70501
         End If
 
         'RETRIEVE DATA       
-        MSP_Value = (TMP_VAR_1 And &H3F)                                                  'MSP Position code
+        MSP_Value = (TMP_VAR_1 And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION__TYPE.fldmask_MSP)                                                  'MSP Position code
         RHBpin = False
-        If (TMP_VAR_1 And &H40) <> 0 Then RHBpin = True                                         'decode RHBpin on DIAG BUS
+        If (TMP_VAR_1 And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION__TYPE.bitmask_RHBpin) <> 0 Then RHBpin = True                                         'decode RHBpin on DIAG BUS
 
         'UPDATE CLASS FIELDS 
-        NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.REG_Val = DeviceAns_16bit And &HFFI
+        NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.REG_Val = DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION__TYPE.REG_mask
         NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.MSP_FldVal = TMP_VAR_1
         NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_06__STATUS_RHBpin_MICRO_STEP_POSITION.RHBpin_Bit = RHBpin
         Return APP_CORE__ERR_CODE_SUCCESS
@@ -391,8 +391,8 @@ Module APP__ACTIONS_NCV70501
         ' values of 4 and up reach bit 6, the bit DiagEN sets. A total above 255 fails the CByte
         ' below.
         LOCAL_DATA = LOCAL_DATA + (EMC_Slope << 4)
-        If (SleepOption = True) Then LOCAL_DATA = LOCAL_DATA Or &H8
-        If (DiagEN = True) Then LOCAL_DATA = LOCAL_DATA Or &H40
+        If (SleepOption = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_03__CTRL_EMC_SM__TYPE.bitmask_SLP
+        If (DiagEN = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_03__CTRL_EMC_SM__TYPE.bitmask_DIAGEN
 
         'CALL THE COMMAND
         TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_03__CTRL_EMC_SM, LOCAL_DATA, DeviceID)
@@ -426,10 +426,10 @@ Module APP__ACTIONS_NCV70501
 
         'INSERT BITS CLUSTER in LOCAL_DATA Variable
         LOCAL_DATA = LOCAL_DATA + StallThresIdx                                       'Stall threshold index
-        If (DIRPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or &H80
-        If (RHBPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or &H40
-        If (NXTP = True) Then LOCAL_DATA = LOCAL_DATA Or &H20
-        If (MOTEN = True) Then LOCAL_DATA = LOCAL_DATA Or &H10
+        If (DIRPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_DIRP
+        If (RHBPolarity = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_RHBP
+        If (NXTP = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_NXTP
+        If (MOTEN = True) Then LOCAL_DATA = LOCAL_DATA Or APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_MOTEN
 
         'CALL IC REGISTERS 
         TMP_ERR_CODE = NCV705x4_WRITE_REG(NCV705x4_Memory_ADDR_01__CTRL_DIR_MOT_STALL, LOCAL_DATA, DeviceID)
@@ -440,11 +440,11 @@ Module APP__ACTIONS_NCV70501
             'UPDATE FIELDS
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.NXTP_BitVal = False          'NXTP <=0
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = True            'DIRP <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H80) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_DIRP) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.DIRP_BitVal = False
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = True          'RHBP <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H40) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_RHBP) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.RHBP_BitVal = False
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = True         'MOTEN <=1
-            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And &H10) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = False
+            If (NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.REG_Val And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_01__CTRL_DIR_MOT_STALL__TYPE.bitmask_MOTEN) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_01__CTRL_DIR_MOT_STALL.MOTEN_BitVal = False
         End If
 
         Return TMP_ERR_CODE
@@ -596,18 +596,18 @@ Module APP__ACTIONS_NCV70501
         ' prefix.
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.TOP_BOTTOM_REG_X_BitVal = True       ''Top transistor
-            If (DeviceAns_16bit And &H40) <> 0 Then
+            If (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_08__STATUS_PWM_X__TYPE.bitmask_TOP_BOTTOM_REG_X) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.TOP_BOTTOM_REG_X_BitVal = False      'bottom transistor
                 DecodedStr = DecodedStr & "TOPX "
             End If
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.SIGN_X_BitVal = True       'positive phase depends on the electric position of the motor
-            If (DeviceAns_16bit And &H20) <> 0 Then
+            If (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_08__STATUS_PWM_X__TYPE.bitmask_SIGN_X) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.SIGN_X_BitVal = False      'negative phase depends on the electric position of the motor
                 DecodedStr = DecodedStr & "SIGNX "
             End If
             ' REG_Val keeps the low byte. The PWM field is the 5-bit value 0..31.
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.REG_Val = (DeviceAns_16bit And &HFF)
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal = (DeviceAns_16bit And &H1F)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.REG_Val = (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_08__STATUS_PWM_X__TYPE.REG_mask)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal = (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_08__STATUS_PWM_X__TYPE.fldmask_PWM_X)
             ' VB's / is floating-point division, so the duty is not truncated, e.g. 20 gives 64.5
             ' %. Str adds a leading space for non-negative numbers.
             DecodedStr = DecodedStr & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal) & " (dec)  = " & Str(Math.Round(((NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_08__STATUS_PWM_X.PWM_X_FldVal / 31) * 100), 1)) & " (%)"
@@ -641,17 +641,17 @@ Module APP__ACTIONS_NCV70501
         ' prefix.
         If TMP_ERR_CODE = APP_CORE__ERR_CODE_SUCCESS Then
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.TOP_BOTTOM_REG_Y_BitVal = True       ''Top transistor
-            If (DeviceAns_16bit And &H40) <> 0 Then
+            If (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_09__STATUS_PWM_Y__TYPE.bitmask_TOP_BOTTOM_REG_Y) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.TOP_BOTTOM_REG_Y_BitVal = False      'bottom transistor
                 DecodedStr = DecodedStr & "TOPY "
             End If
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.SIGN_Y_BitVal = True       'positive phase depends on the electric position of the motor
-            If (DeviceAns_16bit And &H20) <> 0 Then
+            If (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_09__STATUS_PWM_Y__TYPE.bitmask_SIGN_Y) <> 0 Then
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.SIGN_Y_BitVal = False      'negative phase depends on the electric position of the motor
                 DecodedStr = DecodedStr & "SIGNY "
             End If
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.REG_Val = (DeviceAns_16bit And &HFF)
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal = (DeviceAns_16bit And &H1F)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.REG_Val = (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_09__STATUS_PWM_Y__TYPE.REG_mask)
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal = (DeviceAns_16bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_09__STATUS_PWM_Y__TYPE.fldmask_PWM_Y)
             ' Same scaling as PWM_X: field 0..31 over 31 gives the percentage, e.g. 31 gives 100
             ' %.
             DecodedStr = DecodedStr & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal) & " (dec)  = " & Str(Math.Round(((NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_09__STATUS_PWM_Y.PWM_Y_FldVal / 31) * 100), 1)) & " (%)"
@@ -711,7 +711,7 @@ Module APP__ACTIONS_NCV70501
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.REG_Val = DeviceAns_16Bit
 
             'RETRIEVE PARITY BIT (from MSB) AND COMPARE TO THE CALC PARITY ON 7 DATA FIELD BIT
-            If (DeviceAns_16Bit And &H80I) = &H80I Then ParityBitHigh = True
+            If (DeviceAns_16Bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_PARITY) = APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_PARITY Then ParityBitHigh = True
             ' Bits 6..0 are the data covered by parity. Bit 7 is the parity bit itself.
             LOCAL_DATA = DeviceAns_16Bit And &H7FI                          '7 data field bits
             NewParity = ParityCalcEven(LOCAL_DATA, 8)
@@ -726,7 +726,7 @@ Module APP__ACTIONS_NCV70501
             End If
 
             'SEARCH FOR DIRP PIN STATUS ON DIAGNOSTIC BUS
-            If (DeviceAns_16Bit And &H40I) <> 0 Then
+            If (DeviceAns_16Bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_DIRpin) <> 0 Then
                 DecodedStr = DecodedStr & "DIRpin=1"
                 NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.DIRpin_Bit = True
             Else
@@ -735,14 +735,14 @@ Module APP__ACTIONS_NCV70501
             End If
 
             'BEMF VALUE AND SIGN
-            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal = (DeviceAns_16Bit And &H1FI)            'BEMF VALUE
+            NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal = (DeviceAns_16Bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.fldmask_BEMF)            'BEMF VALUE
             ' Volts = code * 2.41 / 40, e.g. code 10 gives 0.6025 V and code 31 gives about 1.868
             ' V.
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal_REAL_V = NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal * 2.41 / 40
             NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMFSIGN_NEG_BitVal = True      'Negative SIGN BEMF
             ' Bit 5 set means negative BEMF. The flag defaults to True and is cleared only when
             ' the bit is 0.
-            If (DeviceAns_16Bit And &H20) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMFSIGN_NEG_BitVal = False            'Q5=0 Positive SIGN BEMF
+            If (DeviceAns_16Bit And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_BEMFSIGN_NEG) = 0 Then NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMFSIGN_NEG_BitVal = False            'Q5=0 Positive SIGN BEMF
             ' Str adds a leading space for non-negative values, so the text reads "BEMF=
             ' 10(dec)".
             DecodedStr = DecodedStr & "; BEMF= " & Str(NCV705x4(DeviceID).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE.BEMF_FldVal) & "(dec)"
@@ -789,41 +789,41 @@ Module APP__ACTIONS_NCV70501
             ' not decoded for the open/short registers.
             Case NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1F"
-                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  OPEN Y"
-                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_BOT"
-                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_TOP"
-                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_BOT"
-                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_TOP"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_PARITY) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1F"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_OPEN_Y) <> 0 Then DecodedStr = DecodedStr & "  OPEN Y"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_SHORT_YP_BOT) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_BOT"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_SHORT_YP_TOP) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YP_TOP"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_SHORT_YN_BOT) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_BOT"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_11__STATUS_OPEN_SHORTS_Y__TYPE.bitmask_SHORT_YN_TOP) <> 0 Then DecodedStr = DecodedStr & "  SHORT_YN_TOP"
 
             Case NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1E"
-                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  OPEN X"
-                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_BOT"
-                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_TOP"
-                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_BOT"
-                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_TOP"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_PARITY) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x1E"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_OPEN_X) <> 0 Then DecodedStr = DecodedStr & "  OPEN X"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_SHORT_XP_BOT) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_BOT"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_SHORT_XP_TOP) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XP_TOP"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_SHORT_XN_BOT) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_BOT"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_10__STATUS_OPEN_SHORTS_X__TYPE.bitmask_SHORT_XN_TOP) <> 0 Then DecodedStr = DecodedStr & "  SHORT_XN_TOP"
 
             Case NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x08"
-                If (REGVal And &H40) <> 0 Then DecodedStr = DecodedStr & "  SPIErr"
-                If (REGVal And &H20) <> 0 Then DecodedStr = DecodedStr & "  SHORT"           'Datasheet get wrong, SHORT AND OPEN are reversed
-                If (REGVal And &H10) <> 0 Then DecodedStr = DecodedStr & "  OPEN"            'Datasheet get wrong, SHORT AND OPEN are reversed
-                If (REGVal And &H8) <> 0 Then DecodedStr = DecodedStr & "  TSD"
-                If (REGVal And &H4) <> 0 Then DecodedStr = DecodedStr & "  TW"
-                If (REGVal And &H2) <> 0 Then DecodedStr = DecodedStr & "  STALL"
-                If (REGVal And &H1) <> 0 Then DecodedStr = DecodedStr & "  HR"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_PARITY) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x08"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_SPIERR) <> 0 Then DecodedStr = DecodedStr & "  SPIErr"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_SHORT) <> 0 Then DecodedStr = DecodedStr & "  SHORT"           'Datasheet get wrong, SHORT AND OPEN are reversed
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_OPEN) <> 0 Then DecodedStr = DecodedStr & "  OPEN"            'Datasheet get wrong, SHORT AND OPEN are reversed
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_TSD) <> 0 Then DecodedStr = DecodedStr & "  TSD"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_TW) <> 0 Then DecodedStr = DecodedStr & "  TW"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_STALL) <> 0 Then DecodedStr = DecodedStr & "  STALL"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_05__STATUS_GENERAL_ERRORS__TYPE.bitmask_HR) <> 0 Then DecodedStr = DecodedStr & "  HR"
 
             Case NCV705x4_Memory_ADDR_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE
                 'DIFFERENT DECODE PER REGISTER (per name)
-                If (REGVal And &H80) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x0B"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_PARITY) <> 0 Then DecodedStr = DecodedStr & "  PAR_0x0B"
                 ' Bit 5 is the BEMF sign, matching the sign handling in
                 ' NCV705x4_APP_CMD__READ_BEMF_DIRpin.
-                If (REGVal And &H20) <> 0 Then DecodedStr = DecodedStr & "  BEMF_NegSign"
+                If (REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.bitmask_BEMFSIGN_NEG) <> 0 Then DecodedStr = DecodedStr & "  BEMF_NegSign"
                 DAC_LSB = 0.5
-                TMP_VAR_I = REGVal And &H1F
+                TMP_VAR_I = REGVal And APP__DEVICE_NCV70501__CLASS.NCV70501_SPI_REG_07__STATUS_DIRpin_BACK_ELECTROMOTIVE_FORCE__TYPE.fldmask_BEMF
                 DAC_LSB = DAC_LSB * (4 * TMP_VAR_I * 2.41) / 160
                 DecodedStr = DecodedStr & "BEMF [V] = " & Str(Math.Round(DAC_LSB, 3)) & " (dec)"
 

@@ -10,8 +10,8 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
 
 
     ''' <summary>
-    ''' Of these, the shown code sets only drv_no_error and drv_connection_error_at_USB_port as
-    ''' the error condition.
+    ''' Of these, only drv_no_error and drv_connection_error_at_USB_port are ever stored as
+    ''' Status.Driver_ErrorCondition.
     ''' </summary>
     Public Enum DRV_Error_Type As Byte
         drv_no_error = &H0
@@ -120,13 +120,13 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
         Dim SPI_ConfigParam_WordSize As AmisEcuSimMKIILib.SPI_WordLength
         '***********************************************************************************************
 
-        SPI_Driver_Connect = &HFF                                                                       'DEFAULT VALUE ON ENTRY
+        SPI_Driver_Connect = DRV_Error_Type.drv_general_error                                           'DEFAULT VALUE ON ENTRY
 
         ' Only a full connect creates the ECUSIM object, or connects one kept from a failed
         ' attempt. A frequency-only change with no connection returns &HFF.
         If ECUSIM Is Nothing Or Not DRV_USBtoSPI_Interface.Status.Driver_IsConnected Then              'IF WE DON'T HAVE A VALID REFERENCE TO AN ECUSIM OBJECT
             If SPI_Change_Frequency_Only = True Then
-                SPI_Driver_Connect = &HFF
+                SPI_Driver_Connect = DRV_Error_Type.drv_general_error
                 Exit Function                                                                           'WE TRY AND CONNECT TO USB ONCE IN WHILE
             ElseIf ECUSIM Is Nothing Then
                 ECUSIM = New AmisEcuSimMkII                                                             'we have to open a channel in this instance
@@ -195,10 +195,10 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                                          _ECUSIM_USB_CONFIGURE_RESPONSE_OUT)
 
                 If _ECUSIM_USB_CONFIGURE_RESPONSE_OUT = &H0 Then
-                    SPI_Driver_Connect = &H0
+                    SPI_Driver_Connect = DRV_Error_Type.drv_no_error
                 End If
             Else
-                SPI_Driver_Connect = &H0                                                                'on port, config spi interface
+                SPI_Driver_Connect = DRV_Error_Type.drv_no_error                                        'on port, config spi interface
             End If
 
         Else    'If DRV_USBtoSPI_Interface.Status.Driver_IsConnected = True
@@ -265,7 +265,7 @@ Public Class DRV__USB_SPI_INTERFACE_ECUSIM_MKII_500_v1
                     End With
                     ' Status is marked as a USB port error before returning, so later transfers
                     ' return &HFF.
-                    Return 1
+                    Return DRV_Error_Type.drv_connection_error_at_USB_port
             End Select
 
         End If

@@ -44,9 +44,9 @@ Public Class Frm_GUI_Main_Interface
         ' Val reads only the leading number, so "300 [kHz]" gives 300 and text with no number
         ' gives 0.
         SPI_Frequency_kHz = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
-        If SPI_Frequency_kHz < 100 Then SPI_Frequency_kHz = 100
+        If SPI_Frequency_kHz < comm_interface_spi_frequency_kHz_Min Then SPI_Frequency_kHz = comm_interface_spi_frequency_kHz_Min
         ' Clamp to 100..1000 kHz. For example, "2500" becomes 1000 and "abc" becomes 100.
-        If SPI_Frequency_kHz > 1000 Then SPI_Frequency_kHz = 1000
+        If SPI_Frequency_kHz > comm_interface_spi_frequency_kHz_Max Then SPI_Frequency_kHz = comm_interface_spi_frequency_kHz_Max
         ' Str puts a leading space before positive numbers, giving " 300 [kHz]". Val skips that
         ' space, so the text still parses on the next click. This rewrite raises TextChanged,
         ' which leaves the box in the change colour.
@@ -137,8 +137,8 @@ Public Class Frm_GUI_Main_Interface
 
         SPI_Frequency_kHz = Val(Txt_COMM_INTERFACE_BUS_FREQUENCY.Text)
 
-        If SPI_Frequency_kHz < 100 Then SPI_Frequency_kHz = 100
-        If SPI_Frequency_kHz > 1000 Then SPI_Frequency_kHz = 1000
+        If SPI_Frequency_kHz < comm_interface_spi_frequency_kHz_Min Then SPI_Frequency_kHz = comm_interface_spi_frequency_kHz_Min
+        If SPI_Frequency_kHz > comm_interface_spi_frequency_kHz_Max Then SPI_Frequency_kHz = comm_interface_spi_frequency_kHz_Max
         ' The text has to be rewritten before the colour is set below. Otherwise TextChanged would
         ' replace the OK/KO colour with the change colour.
         Txt_COMM_INTERFACE_BUS_FREQUENCY.Text = Str(SPI_Frequency_kHz) + " [kHz]"

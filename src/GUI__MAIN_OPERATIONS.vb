@@ -388,29 +388,24 @@ Module GUI__MAIN_OPERATIONS
             If err_code_app_cmd <> &H0 Then
                 .TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_01.Text = "Read error"
             Else
-                Dim vect_reg_bit_index As Int32
                 Dim temp_reg_val As Int32
                 ''-----------------------
                 ''Diagnostic R01: - DIAG_01: STATUS_GENERAL_ERR
                 temp_reg_val = APP__ACTIONS_NCV70501.NCV705x4(0).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_05__STATUS_GENERAL_ERRORS.REG_Val
-                ' The decode index is the register number in the memory map name: &H5 for REG_05,
-                ' &HA (10) for REG_10 and &HB (11) for REG_11. Only device 0 is read here.
-                vect_reg_bit_index = &H5
-                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, CByte(vect_reg_bit_index))
+                ' Only device 0 is read here.
+                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS)
                 .TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_01.Text = info_txt
 
                 ''---------------------------
                 ''Diagnostic R04: - DIAG_03: STATUS_OPEN_SHORTS_X
                 temp_reg_val = APP__ACTIONS_NCV70501.NCV705x4(0).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_10__STATUS_OPEN_SHORTS_X.REG_Val
-                vect_reg_bit_index = &HA
-                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, CByte(vect_reg_bit_index))
+                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X)
                 .TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_03.Text = info_txt
 
                 ''---------------------------
                 ''Diagnostic R05: - DIAG_04: STATUS_OPEN_SHORTS_Y
                 temp_reg_val = APP__ACTIONS_NCV70501.NCV705x4(0).NCV705x4_INTERFACE.MEMORY_MAP.SPI_REG_11__STATUS_OPEN_SHORTS_Y.REG_Val
-                vect_reg_bit_index = &HB
-                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, CByte(vect_reg_bit_index))
+                info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val, NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y)
                 .TxtBox__APP_NCV705x4_DIAGNOSTIC_INFO_04.Text = info_txt
 
             End If
@@ -431,9 +426,9 @@ Module GUI__MAIN_OPERATIONS
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_01(temp_reg_val, temp_reg_val_byte)
         If err_code = &H0 Then
-            ' This decodes the byte output, not the Int32 one, with the same &H5 index used for
-            ' REG_05 in the read-all routine. On a read error the result is empty text.
-            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &H5, , DeviceID)
+            ' This decodes the byte output, not the Int32 one. On a read error the result is empty
+            ' text.
+            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, NCV705x4_Memory_ADDR_05__STATUS_GENERAL_ERRORS, , DeviceID)
         End If
 
         GUI__APPLICATION_WINDOW_NCV705x4_DIAGNOSTICS_READ_DIAG_01 = info_txt
@@ -451,9 +446,8 @@ Module GUI__MAIN_OPERATIONS
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_03(temp_reg_val, temp_reg_val_byte)
         If err_code = &H0 Then
-            ' &HA is register 10, the X open/short status. On a read error the result is empty
-            ' text.
-            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &HA, , DeviceID)
+            ' On a read error the result is empty text.
+            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, NCV705x4_Memory_ADDR_10__STATUS_OPEN_SHORTS_X, , DeviceID)
         End If
 
         GUI__APPLICATION_WINDOW_NCV705x4_DIAGNOSTICS_READ_DIAG_03 = info_txt
@@ -471,9 +465,8 @@ Module GUI__MAIN_OPERATIONS
 
         err_code = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_READ_DIAG_04(temp_reg_val, temp_reg_val_byte)
         If err_code = &H0 Then
-            ' &HB is register 11, the Y open/short status. On a read error the result is empty
-            ' text.
-            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, &HB, , DeviceID)
+            ' On a read error the result is empty text.
+            info_txt = APP__ACTIONS_NCV70501.NCV705x4_APP_CMD__DIAGNOSTICS_REGISTER_DECODE(temp_reg_val_byte, NCV705x4_Memory_ADDR_11__STATUS_OPEN_SHORTS_Y, , DeviceID)
         End If
 
 
